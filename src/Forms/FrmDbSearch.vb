@@ -171,13 +171,14 @@ Public Class FrmDbSearch
             ' Must run first, because Search relies on DefaultQuery, Params and the Columns map
             ' built here.
             ExecutePs(PsName)
-            'Fill default values.
-            Me.TxtSearch.Text = value
+            ' Set before the text, whose TextChanged runs Search, which reads the label as a header.
             If isMultiple Then
                 LblFilter.Text = "Multi"
             Else
-                LblFilter.Text = key
+                LblFilter.Text = DataGridResult.Columns(key).HeaderText
             End If
+            'Fill default values.
+            Me.TxtSearch.Text = value
 
             ' Changing the selection raises SelectedIndexChanged, which runs Search and writes the
             ' value back. A stored value outside 0 to 1 throws, and the Catch below reports it.
