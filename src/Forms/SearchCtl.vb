@@ -257,6 +257,7 @@ Public Class Search
             Popsearch.PsName = Me.PSName
             Popsearch.value = Me.Text
             Popsearch.Lg = Me.Lg
+            Popsearch.SysDep = Me.SysDep
             Popsearch.User = Me.User
             Popsearch.ExecutePs(Me.PSName)
 
