@@ -8,11 +8,6 @@ Imports System.Runtime.ExceptionServices
 Module Gui
     Const Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
 
-    ''' <summary>
-    ''' Captions and texts of the message boxes that came up during the last Run, each closed as it came.
-    ''' </summary>
-    Public ReadOnly Messages As New List(Of String)
-
     Sub Raise(control As Object, method As String, args As EventArgs)
         control.GetType().GetMethod(method, Hidden, Nothing, {args.GetType()}, Nothing).Invoke(control, {args})
     End Sub
@@ -28,16 +23,15 @@ Module Gui
 
     ''' <summary>
     ''' Calls open; each modal dialog of type T that comes up meanwhile is handed to act, which closes it.
+    ''' Message boxes are closed as they come, so that none holds the run.
     ''' </summary>
     Sub Run(Of T As Form)(open As Action, Optional act As Action(Of T) = Nothing)
-        Messages.Clear()
         Dim failure As Exception = Nothing
         Dim acted As T = Nothing
         Using timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick,
                 Sub()
                     For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                        Messages.Add(box.Text & ": " & CStr(box.GetType().GetField("msgbox_text", Hidden).GetValue(box)))
                         box.Close()
                     Next
                     Dim dialog = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
