@@ -83,7 +83,7 @@ Public Class TreeView
             _data = _dsTree.Tables(0)
             ' Setting Sort on DefaultView also reorders every other view bound to this table.
             dataview = _data.DefaultView
-            dataview.Sort = "idt_Relation, idt_Lib"
+            dataview.Sort = RelationName & ", " & ValueName
             _data = dataview.ToTable
             If IsNothing(_row) Then
                 For Each itmRow As DataRow In _data.Rows

@@ -7,8 +7,8 @@ Public Class TreeViewTests
     Public Sub New()
         Dim table As New DataTable
         table.Columns.Add("idt_Key")
-        table.Columns.Add("idt_Relation")
-        table.Columns.Add("idt_Lib")
+        table.Columns.Add("Parent")
+        table.Columns.Add("Label")
         table.Rows.Add("3", "1", "Orders")
         table.Rows.Add("2", "1", "Invoices")
         table.Rows.Add("1", "0", "Docs")
@@ -19,9 +19,9 @@ Public Class TreeViewTests
         host.Controls.Add(tree)
         host.Show()
         tree.DataSource = ds
-        tree.RelationName = "idt_Relation"
+        tree.RelationName = "Parent"
         tree.KeyName = "idt_Key"
-        tree.ValueName = "idt_Lib"
+        tree.ValueName = "Label"
         tree.DataBind()
     End Sub
 
