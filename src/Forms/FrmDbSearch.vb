@@ -98,7 +98,8 @@ Public Class FrmDbSearch
             Me.DialogResult = DialogResult.OK
             Me.Close()
         Catch ex As Exception
-            Me.DialogResult = DialogResult.OK
+            result.Clear()
+            Me.DialogResult = DialogResult.Cancel
             Me.Close()
         End Try
 
