@@ -127,7 +127,9 @@ Public Class FrmDbSearch
         If e.RowIndex = -1 And e.ColumnIndex = -1 Then
 
             e.Graphics.Clear(Color.Gray)
-            e.Graphics.DrawString("*", New Font("Arial", 10, FontStyle.Bold), Brushes.Blue, New Point(e.CellBounds.Width / 3, 4))
+            Using starFont As New Font("Arial", 10, FontStyle.Bold)
+                e.Graphics.DrawString("*", starFont, Brushes.Blue, New Point(e.CellBounds.Width / 3, 4))
+            End Using
             e.Handled = True
             isPainting = True
 
@@ -327,10 +329,11 @@ Public Class FrmDbSearch
             Next
         End If
 
-        ' The closing parenthesis and OrderBy are appended only when the stored query already had
-        ' a where clause.
+        ' The closing parenthesis is appended only when the stored query already had a where clause.
         If bOrderBy = True Then
             Query &= ") " & OrderBy
+        Else
+            Query &= " " & OrderBy
         End If
 
 

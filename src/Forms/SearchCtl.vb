@@ -130,6 +130,7 @@ Public Class Search
         AddHandler Popsearch.FormClosing, AddressOf frm_Closing
         Popsearch.StartPosition = FormStartPosition.CenterScreen
         Popsearch.ShowDialog(Me)
+        Popsearch.Dispose()
     End Sub
 
 
