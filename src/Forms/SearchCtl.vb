@@ -1,5 +1,4 @@
 Imports DordeRex.Windows.Common
-Imports DordeRex.Windows.Forms.Common
 Imports Miridor.Common.Library
 
 Namespace Forms
