@@ -34,10 +34,7 @@ Public Class FrmDbSearch
         Get
             ' The match mode is stored per user, and 0 (starts-with) is used when nothing is
             ' saved.
-            Dim ifilter = UserParamHelper.GetParam(Of Integer)(Common.Db, User, "dbSearch", "defaultValueFilter", 0)
-
-
-            Return ifilter
+            Return UserParamHelper.GetParam(Of Integer)(Common.Db, User, "dbSearch", "defaultValueFilter", 0)
 
         End Get
         Set(value As Integer)
@@ -272,7 +269,7 @@ Public Class FrmDbSearch
         'Select ArtRefExt ,ArtRefInt ,ArtRefClt ,ArtDes From Article 
         'where ((ArtRefExt like '%6%' or ArtRefInt like '%6%' or ArtRefClt like '%6%' or ArtDes like '%6%') and pasactif=1 ) ORDER BY ArtRefExt
         Dim i As Integer
-        Dim bOrderBy = False
+        Dim bHasWhere = False
         ' Single quotes are doubled so the typed text stays inside the quoted LIKE literal, e.g.
         ' O'Brien becomes O''Brien. A Nothing value becomes an empty pattern such as '%', which
         ' matches every non-null row.
@@ -280,7 +277,7 @@ Public Class FrmDbSearch
         ' Only a lowercase, space-bounded " where " counts. In that case the filter is added with
         ' " and (" and closed at the end. Otherwise it starts a new where clause.
         If DefaultQuery.Contains(" where ") Then
-            bOrderBy = True
+            bHasWhere = True
             Query = DefaultQuery & " and ("
         Else
             Query = DefaultQuery & " where "
@@ -330,7 +327,7 @@ Public Class FrmDbSearch
         End If
 
         ' The closing parenthesis is appended only when the stored query already had a where clause.
-        If bOrderBy = True Then
+        If bHasWhere = True Then
             Query &= ") " & OrderBy
         Else
             Query &= " " & OrderBy
