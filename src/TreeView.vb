@@ -79,7 +79,7 @@ Public Class TreeView
     Private Sub BuildTree(Optional ByVal _row As DataRow = Nothing)
         Try
             Dim dataview As DataView
-            Dim _data As New DataTable
+            Dim _data As DataTable
             _data = _dsTree.Tables(0)
             ' Setting Sort on DefaultView also reorders every other view bound to this table.
             dataview = _data.DefaultView
@@ -94,12 +94,12 @@ Public Class TreeView
                     End If
                 Next
             Else
-                Dim childNode As TreeNode = Nothing
+                Dim parentNode As TreeNode = Nothing
                 ' Find searches all levels by node Name; with duplicate keys the first match
                 ' receives the child.
-                childNode = TrvData.Nodes.Find(Trim(_row(RelationName).ToString).ToString, True).FirstOrDefault()
-                If Not childNode Is Nothing Then
-                    TrvData.Nodes.Find(Trim(_row(RelationName).ToString), True).First.Nodes.Add(Trim(_row.Item(KeyName).ToString), Trim(_row.Item(ValueName).ToString))
+                parentNode = TrvData.Nodes.Find(Trim(_row(RelationName).ToString), True).FirstOrDefault()
+                If Not parentNode Is Nothing Then
+                    parentNode.Nodes.Add(Trim(_row.Item(KeyName).ToString), Trim(_row.Item(ValueName).ToString))
                 End If
             End If
         Catch ex As Exception
