@@ -140,7 +140,6 @@ Public Class Search
         Try
             Dim args = New ResultEventArgs
 
-            args.Result = New Dictionary(Of String, String)
             If Popsearch.result.Count > 0 Then
                 args.Result = Popsearch.result
                 Me.Text = Trim(Popsearch.result(Key))
@@ -262,7 +261,6 @@ Public Class Search
             Popsearch.ExecutePs(Me.PSName)
 
             arg = New ResultEventArgs
-            arg.Result = New Dictionary(Of String, String)
 
             ' ExecutePs must leave at least one table in dsResult.
             Dim count As Integer = Popsearch.dsResult.Tables(0).Rows.Count
